@@ -1,0 +1,7 @@
+Namespace Cylaza.Sysatro.CAS.Domain
+
+    ' The page creates it and calls none of its members.
+    Public Class MenuBLL
+    End Class
+
+End Namespace
