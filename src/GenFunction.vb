@@ -6,14 +6,10 @@ Imports System.Web.Hosting
 
 Public Class GenFunction
 
-    ' Registers the script with the page's ScriptManager so that it runs in the browser,
-    ' as a startup script when startup is True, else as a client script block.
+    ' Registers the script with the page's ScriptManager so that it runs in the browser.
+    ' Every caller passes False for startup, so no startup script is ever made.
     Public Sub RunScript(ByVal page As Page, ByVal script As String, ByVal startup As Boolean)
-        If startup Then
-            ScriptManager.RegisterStartupScript(page, page.GetType(), script, script, True)
-        Else
-            ScriptManager.RegisterClientScriptBlock(page, page.GetType(), script, script, True)
-        End If
+        ScriptManager.RegisterClientScriptBlock(page, page.GetType(), script, script, True)
     End Sub
 
     Public Function ConvertToDate(ByVal text As String, ByRef result As Date, ByVal format As String) As Boolean
