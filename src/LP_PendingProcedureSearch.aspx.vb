@@ -54,7 +54,9 @@ Partial Class LP_PendingProcedureSearch
                 txtFrom.Focus()
                 Exit Sub
             ElseIf _genFun.ConvertToDate(txtFrom.Text, FromDate1, "dd/MM/yyyy") = False Then
-                FromDate1 = FromDate1
+                _genFun.RunScript(Me, "ShowError('Warning','Please select a valid from date');", False)
+                txtFrom.Focus()
+                Exit Sub
             End If
 
             If txtTo.Text = "" Then
@@ -62,7 +64,9 @@ Partial Class LP_PendingProcedureSearch
                 txtTo.Focus()
                 Exit Sub
             ElseIf _genFun.ConvertToDate(txtTo.Text, ToDate1, "dd/MM/yyyy") = False Then
-                ToDate1 = FromDate1
+                _genFun.RunScript(Me, "ShowError('Warning','Please select a valid to date');", False)
+                txtTo.Focus()
+                Exit Sub
             End If
 
             If (txtPatientNo.Value.Trim.Length > 0) Then
@@ -111,6 +115,7 @@ Partial Class LP_PendingProcedureSearch
             End If
         Catch ex As Exception
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl.ToString, ex, "", "")
+            _genFun.RunScript(Me, "ShowError('Error','The pending procedures could not be loaded');", False)
         End Try
     End Sub
 

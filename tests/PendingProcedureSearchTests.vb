@@ -22,6 +22,8 @@ Public Class PendingProcedureSearchTests
         Assert.Equal({"RQ02"}, PageSession.Listed(_page.Post("BtnShow", "txtPatientNo", "", "txtPatientName", "jon")))
         Assert.Equal({"RQ03"}, PageSession.Listed(_page.Post("BtnShow", "txtPatientName", "", "txtMrnId", "ABC")))
         Assert.Contains("ShowError('Warning','Please select from date');", _page.Post("BtnShow", "txtFrom", ""))
+        Assert.Contains("ShowError('Warning','Please select a valid from date');", _page.Post("BtnShow", "txtFrom", "2026-12-14"))
+        Assert.Contains("ShowError('Warning','Please select a valid to date');", _page.Post("BtnShow", "txtFrom", Today, "txtTo", "2026-12-20"))
     End Sub
 
     <Fact>
@@ -44,7 +46,9 @@ Public Class PendingProcedureSearchTests
         Dim log As String = Path.Combine(AppContext.BaseDirectory, "../../../../src/App_Data/LabPortal.log")
         Dim before As Integer = If(File.Exists(log), File.ReadAllText(log).Length, 0)
         _page.Get()
-        Assert.Contains("id=""rptProcedureSearch""", _page.Post("BtnShow", "hidHeight", "99999999999"))
+        Dim html As String = _page.Post("BtnShow", "hidHeight", "99999999999")
+        Assert.Contains("id=""rptProcedureSearch""", html)
+        Assert.Contains("ShowError('Error','The pending procedures could not be loaded');", html)
         Assert.Contains("Method : GetData", File.ReadAllText(log).Substring(before))
     End Sub
 End Class
