@@ -22,7 +22,7 @@ Partial Class LP_PendingProcedureSearch
             End If
             Dim menuBLL As New Cylaza.Sysatro.CAS.Domain.MenuBLL
         Catch ex As Exception
-            _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl.ToString, ex, "", "")
+            _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub
     Private Sub RunScript(ByVal Script As String)
@@ -33,7 +33,7 @@ Partial Class LP_PendingProcedureSearch
         Try
             GetData()
         Catch ex As Exception
-            _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl.ToString, ex, "", "")
+            _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub
     Public Sub GetData()
@@ -84,15 +84,15 @@ Partial Class LP_PendingProcedureSearch
 
             End If
 
-            If txtPatientNo.Value.ToString.Trim.Length > 0 And txtPatientNo.Value.ToString <> "" Then
+            If txtPatientNo.Value.Trim.Length > 0 And txtPatientNo.Value <> "" Then
                 searchstring = searchstring + " and patprocdreqmst.PT_NO ='" & txtPatientNo.Value.Replace("'", "''") & "'  "
             End If
 
-            If txtMrnId.Value.ToString.Trim.Length > 0 And txtMrnId.Value.ToString <> "" Then
+            If txtMrnId.Value.Trim.Length > 0 And txtMrnId.Value <> "" Then
                 searchstring = searchstring & " and (upper(patient.PTC_REFCLINICPTNO) LIKE '%" & txtMrnId.Value.Trim.ToUpper().Replace("'", "") & "%'  )     "
             End If
 
-            If txtPatientName.Value.ToString.Trim.Length > 0 And txtPatientName.Value.ToString <> "" Then
+            If txtPatientName.Value.Trim.Length > 0 And txtPatientName.Value <> "" Then
                 searchstring = searchstring & " and (upper(patient.PTC_PTNAME) LIKE '%" & txtPatientName.Value.Trim.ToUpper().Replace("'", "") & "%'  )"
             End If
 
@@ -114,7 +114,7 @@ Partial Class LP_PendingProcedureSearch
                 Exit Sub
             End If
         Catch ex As Exception
-            _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl.ToString, ex, "", "")
+            _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
             _genFun.RunScript(Me, "ShowError('Error','The pending procedures could not be loaded');", False)
         End Try
     End Sub
@@ -133,7 +133,7 @@ Partial Class LP_PendingProcedureSearch
             txtMrnId.Value = ""
             GetData()
         Catch ex As Exception
-            _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl.ToString, ex, "", "")
+            _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
     End Sub
 
