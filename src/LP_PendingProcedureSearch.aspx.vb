@@ -20,7 +20,6 @@ Partial Class LP_PendingProcedureSearch
                 txtTo.Text = Date.Today.ToString("dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture)
                 GetData()
             End If
-            Dim menuBLL As New Cylaza.Sysatro.CAS.Domain.MenuBLL
         Catch ex As Exception
             _genFun.AddToLogFile("Method : " & System.Reflection.MethodInfo.GetCurrentMethod.Name & " , Exception: " & ex.Message & " Exception Path : " & System.Web.HttpContext.Current.Request.RawUrl, ex, "", "")
         End Try
@@ -38,15 +37,10 @@ Partial Class LP_PendingProcedureSearch
     End Sub
     Public Sub GetData()
         Try
-            Dim Fromdate As String
-            Dim Todate As String
             Dim searchstring As String
             Dim FromDate1 As Date
             Dim ToDate1 As Date
-            Fromdate = txtFrom.Text
-            Todate = txtTo.Text
             searchstring = ""
-            Dim dt As New DataTable
             Dim LPBLL As New Cylaza.Sysatro.CAS.Domain.LabPortalBLL
 
             If txtFrom.Text = "" Then

@@ -1,7 +1,0 @@
-Namespace Cylaza.Sysatro.CAS.Domain
-
-    ' The page creates it and calls none of its members.
-    Public Class MenuBLL
-    End Class
-
-End Namespace
